@@ -382,17 +382,7 @@ Public Class Tools
                     Select Case filetype
                         Case "WESYS"
                             _subtypes(j) = filetype
-                            Dim memory_ As New MemoryStream
-                            If zlib.isCompressed(_subfiles(j)) Then
-                                memory_ = zlib.unpack(_subfiles(j))
-                            Else
-                                Dim mem As BinaryReader = New BinaryReader(_subfiles(j))
-                                mem.BaseStream.Seek(16, SeekOrigin.Begin)
-                                Dim _buffer As Byte() = New Byte(_subfiles(j).Length - 16) {}
-                                mem.Read(_buffer, 0, _buffer.Length)
-                                mem.Close()
-                                memory_.Write(_buffer, 0, _buffer.Length)
-                            End If
+                            Dim memory_ As MemoryStream = unpack(_subfiles(j))
                             If subfileType(memory_) = "WE00" Then
                                 imagelist.Images.Add(name, WE00.read(memory_))
                                 datalist.Items(j).ImageKey = name
@@ -430,6 +420,16 @@ Public Class Tools
             Catch ex As Exception
                 MsgBox("ERROR : " & ex.Message, vbCritical)
             End Try
+        End Function
+
+        ''' <summary>
+        ''' The body of a WESYS sub-file, unpacked when zlib-packed; the sub-file itself stays open.
+        ''' </summary>
+        Public Shared Function unpack(ByVal subfile As MemoryStream) As MemoryStream
+            If zlib.isCompressed(subfile) Then Return zlib.unpack(subfile)
+            Dim memory_ As New MemoryStream
+            memory_.Write(subfile.ToArray(), 16, subfile.Length - 16)
+            Return memory_
         End Function
 
         Public Shared Function subfileType(ByVal subfile As MemoryStream)

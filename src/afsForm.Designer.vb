@@ -132,7 +132,6 @@ Partial Class afsForm
         '
         'btnOpen
         '
-        Me.btnOpen.Enabled = False
         Me.btnOpen.Image = CType(resources.GetObject("btnOpen.Image"), System.Drawing.Image)
         Me.btnOpen.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
         Me.btnOpen.Name = "btnOpen"

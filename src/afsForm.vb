@@ -31,15 +31,35 @@ Public Class afsForm
         ''' </summary>
         ''' <param name="filepath">The file path</param>
         Public Shared Function Runfile(ByVal filepath As String)
-
+            _opened = False
+            If Tools.DESFile.fileType(filepath) = "AFS" Then _opened = split(filepath)
         End Function
 
         ''' <summary>
         ''' Split AFs archieve
         ''' </summary>
         ''' <param name="filepath">File Path</param>
-        Public Shared Function split(ByVal filepath As String)
-
+        Public Shared Function split(ByVal filepath As String) As Boolean
+            Try
+                Using reader As New BinaryReader(File.Open(filepath, FileMode.Open))
+                    reader.BaseStream.Seek(4, SeekOrigin.Begin)
+                    Dim count As Integer = reader.ReadInt32
+                    If count < 0 OrElse 12L + count * 8L > reader.BaseStream.Length Then
+                        Throw New InvalidDataException("Invalid archive entry count")
+                    End If
+                    ReDim lvitems(count - 1)
+                    mainList.Items.Clear()
+                    For i As Integer = 0 To count - 1
+                        reader.BaseStream.Seek(12 + (i * 8), SeekOrigin.Begin)
+                        lvitems(i) = mainList.Items.Add("unnamed_" & i)
+                        lvitems(i).SubItems.Add(Tools.DESFile.formatSize(reader.ReadInt32))
+                    Next
+                End Using
+                Return True
+            Catch ex As Exception
+                MsgBox("ERROR : " & ex.Message, vbCritical)
+                Return False
+            End Try
         End Function
 
 
@@ -106,6 +126,40 @@ Public Class afsForm
     End Sub
 
     Private Sub btnApplyString_Click(sender As System.Object, e As System.EventArgs) Handles btnApplyString.Click
-
+        Dim slot As Byte() = My.Resources._default
+        If chkSelectfile.IsChecked Then
+            If txtOpenFileSlot.Text.Length <= 0 Then
+                MsgBox("ERROR : Sub File path can't be null", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
+                Exit Sub
+            End If
+            slot = File.ReadAllBytes(txtOpenFileSlot.Text)
+        End If
+        If Not expandSlots(slot, slotCounter.Value) Then Exit Sub
+        If App.Filemanager.Save("SAVE AFS", "PES IMG Archive (*.img)|*.img|PES AFS Archive (*.afs)|*.afs",
+                                App.config.readvalue("TemporaryFolder", "Path") & "\_afs.tmp", "", True, "Slots Successfully Added") Then
+            AFS.Runfile(App.Filemanager._savepath)
+            lblAFScount.Text = MainList.Items.Count & " item(s) loaded"
+            lblFilename.Text = App.Filemanager._savepath
+        End If
     End Sub
+
+    ''' <summary>
+    ''' Builds _afs.tmp in the temporary folder: the open archive's entries, unchanged, then count
+    ''' new slots holding slot. The entries pass through a folder that Tools.afs.merge reads in
+    ''' natural order.
+    ''' </summary>
+    Public Function expandSlots(ByVal slot As Byte(), ByVal count As Integer) As Boolean
+        Dim folder As String = App.config.readvalue("TemporaryFolder", "Path") & "\slots"
+        Directory.CreateDirectory(folder)
+        App.emptyDirectory(folder)
+        Dim entries As Integer = MainList.Items.Count
+        For i As Integer = 0 To entries - 1
+            Tools.afs.exportbin(lblFilename.Text, i, folder & "\" & i & ".bin")
+        Next
+        For i As Integer = entries To entries + count - 1
+            File.WriteAllBytes(folder & "\" & i & ".bin", slot)
+        Next
+        expandSlots = Tools.afs.merge(entries + count, folder)
+        Directory.Delete(folder, True)
+    End Function
 End Class
