@@ -501,9 +501,9 @@ Public Class Tools
                         writer.Seek(DESFile.get16range(memory_.Length), SeekOrigin.Begin)
                         writer.Write(datalist.Items(j).Text.ToCharArray)
                         writer.Write(Convert.ToByte(&H0))
-                        nametable += &HC
-                        memory_.Seek(nametable, SeekOrigin.Begin)
                     End If
+                    nametable += &HC
+                    memory_.Seek(nametable, SeekOrigin.Begin)
                 Next
                 memory_.Seek(0, SeekOrigin.Begin)
                 Return memory_
@@ -551,9 +551,9 @@ Public Class Tools
                         writer.Seek(DESFile.get16range(memory_.Length), SeekOrigin.Begin)
                         writer.Write(datalist.Items(j).Text.ToCharArray)
                         writer.Write(Convert.ToByte(&H0))
-                        nametable += &HC
-                        memory_.Seek(nametable, SeekOrigin.Begin)
                     End If
+                    nametable += &HC
+                    memory_.Seek(nametable, SeekOrigin.Begin)
                 Next
                 memory_.Seek(0, SeekOrigin.Begin)
                 Return memory_

@@ -122,18 +122,17 @@ Public Class mainForm
         Dim img As Object = Tools.binary.WE00.read(block)
         If TypeOf img Is Image Then
             blockIndex = index
-            showTexture(img)
+            showTexture(img, Tools.binary.WE00._info, Tools.binary.WE00._hasPalette, Tools.binary.WE00._palette)
         End If
     End Sub
 
-    Private Sub showTexture(ByVal img As Image)
+    Private Sub showTexture(ByVal img As Image, ByVal info() As String, ByVal hasPalette As Boolean, ByVal colors() As Color)
         texture = img
         picture.Image = img
         zoom.Value = 0
-        lblInfo.Text = "Format : " & Tools.binary.WE00._info(0) & vbNewLine & "Width : " & Tools.binary.WE00._info(1) & vbNewLine _
-                       & "Height : " & Tools.binary.WE00._info(2) & vbNewLine & "Bits : " & Tools.binary.WE00._info(3)
-        If Tools.binary.WE00._hasPalette Then
-            Tools.binary.WE00.palette(palettePanel, Tools.binary.WE00._palette)
+        lblInfo.Text = "Format : " & info(0) & vbNewLine & "Width : " & info(1) & vbNewLine & "Height : " & info(2) & vbNewLine & "Bits : " & info(3)
+        If hasPalette Then
+            Tools.binary.WE00.palette(palettePanel, colors)
         Else
             palettePanel.Controls.Clear()
         End If
@@ -168,23 +167,20 @@ Public Class mainForm
     End Sub
 
     ''' <summary>
-    ''' Replaces a texture block with a PNG or DDS file, packed again when the block was a WESYS.
+    ''' Replaces a texture block with a PNG or DDS file, packed again when the block was a WESYS, and
+    ''' previews the file.
     ''' </summary>
     Public Sub importTexture(ByVal index As Integer, ByVal path As String)
-        Dim preview As Image = Tools.binary.WE00.import.getData(path)
-        If IsNothing(preview) Then Exit Sub
-        picture.Image = preview
         Dim block As IO.MemoryStream = Tools.binary.WE00.write(New Tools.binary.WE00._texture With {.id = BitConverter.ToInt16(textureBlock(index).ToArray(), 4), .file = path})
         If IsNothing(block) Then Exit Sub
         If Tools.binary._subtypes(index) = "WESYS" Then block = Tools.zlib.pack(block)
         Tools.binary._subfiles(index) = block
-        Dim img As Image = Tools.binary.WE00.read(textureBlock(index))
         Dim key As String = Datalist.Items(index).Text
         imageList.Images.RemoveByKey(key)
-        imageList.Images.Add(key, img)
+        imageList.Images.Add(key, Tools.binary.WE00.read(textureBlock(index)))
         Datalist.Items(index).ImageKey = key
         blockIndex = index
-        showTexture(img)
+        showTexture(Tools.binary.WE00.import.getData(path), Tools.binary.WE00.import._info, Tools.binary.WE00.import._hasPalette, Tools.binary.WE00.import._palette)
     End Sub
 
     Private Sub btnHexEditor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHexEditor.Click

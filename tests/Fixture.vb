@@ -20,7 +20,9 @@ Public Module Fixture
     ''' <summary>The program's own main window, the default instance that app.vb and Tools.vb use.</summary>
     Public ReadOnly Property Main As mainForm
         Get
-            Return Global.Data_Explore_Studio.My.MyProject.Forms.mainForm
+            Dim form As mainForm = Global.Data_Explore_Studio.My.MyProject.Forms.mainForm
+            If Not form.Visible Then form.Show()
+            Return form
         End Get
     End Property
 
