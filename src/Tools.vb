@@ -815,7 +815,7 @@ Public Class Tools
                 Public Shared Function dds(ByVal input As MemoryStream, _savepath As String)
                     Try
                         input.Seek(16, SeekOrigin.Begin)
-                        Dim buffer As Byte() = New Byte(input.Length - 16) {}
+                        Dim buffer As Byte() = New Byte(input.Length - 17) {}
                         input.Read(buffer, 0, buffer.Length)
                         File.WriteAllBytes(_savepath, buffer)
                         Return True

@@ -21,7 +21,11 @@ Public Module Fixture
     Public ReadOnly Property Main As mainForm
         Get
             Dim form As mainForm = Global.Data_Explore_Studio.My.MyProject.Forms.mainForm
-            If Not form.Visible Then form.Show()
+            If Not form.Visible Then
+                ' No tray icon in tests: its balloon outlives the display at the runner's exit.
+                form.Notify.Visible = False
+                form.Show()
+            End If
             Return form
         End Get
     End Property
@@ -29,11 +33,15 @@ Public Module Fixture
     ''' <summary>Writes a fresh config.ini and runs the program's start (App.Gen).</summary>
     Public Sub Reset(Optional ByVal clickModes As String = "False")
         Directory.CreateDirectory(Temp)
+        WriteConfig(Temp, clickModes)
+        App.Gen()
+    End Sub
+
+    Public Sub WriteConfig(ByVal temporaryFolder As String, Optional ByVal clickModes As String = "False", Optional ByVal more As String = "")
         File.WriteAllText(Path.Combine(Appdata, "config.ini"),
-            "[TemporaryFolder]" & vbLf & "Path=" & Temp & vbLf & "[RecentFiles]" & vbLf & "Count=3" & vbLf &
+            "[TemporaryFolder]" & vbLf & "Path=" & temporaryFolder & vbLf & "[RecentFiles]" & vbLf & "Count=3" & vbLf & more &
             "[Update]" & vbLf & "CheckforUpdate=False" & vbLf & "[HexEditor]" & vbLf & "Path=none" & vbLf &
             "[ClickModes]" & vbLf & "OpenFile=" & clickModes & vbLf & "OpenBlock=" & clickModes & vbLf)
-        App.Gen()
     End Sub
 
     Public Function NewFolder() As String
@@ -202,7 +210,7 @@ Public Module Fixture
         For Each d As Byte In data
             a = (a + d) Mod 65521UI : b = (b + a) Mod 65521UI
         Next
-        z.Write(BigEndian(CInt((b << 16) Or a)), 0, 4)
+        z.Write(BigEndian((b << 16) Or a), 0, 4)
         Chunk(m, "IDAT", z.ToArray())
         Chunk(m, "IEND", New Byte() {})
         Return Save(m.ToArray(), "t8.png")
@@ -228,7 +236,7 @@ Public Module Fixture
         Return Save(m.ToArray(), "t.dds")
     End Function
 
-    Private Function BigEndian(ByVal v As Integer) As Byte()
+    Private Function BigEndian(ByVal v As UInteger) As Byte()
         Dim b As Byte() = BitConverter.GetBytes(v)
         Array.Reverse(b)
         Return b
@@ -245,6 +253,6 @@ Public Module Fixture
                 crc = If((crc And 1UI) <> 0, (crc >> 1) Xor &HEDB88320UI, crc >> 1)
             Next
         Next
-        m.Write(BigEndian(CInt(crc Xor &HFFFFFFFFUI)), 0, 4)
+        m.Write(BigEndian(crc Xor &HFFFFFFFFUI), 0, 4)
     End Sub
 End Module

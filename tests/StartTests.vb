@@ -2,11 +2,11 @@ Public Class StartTests
     <Fact>
     Public Sub GenMakesAndEmptiesTheTemporaryFolderAndListsRecentFiles()
         If Directory.Exists(Temp) Then Directory.Delete(Temp, True)
-        File.WriteAllText(Path.Combine(Appdata, "config.ini"), "[TemporaryFolder]" & vbLf & "Path=" & vbLf & "[RecentFiles]" & vbLf & "Count=4" & vbLf & "num0=a.afs" & vbLf)
+        WriteConfig("", more:="num0=a.afs" & vbLf)
         App.Gen()
         Assert.True(Directory.Exists(Temp))
         Assert.Equal(Application.StartupPath & "\Appdata\Temp", config.readvalue("TemporaryFolder", "Path"))
-        Assert.Equal(4, Main.RecentFiles.DropDownItems.Count)
+        Assert.Equal(3, Main.RecentFiles.DropDownItems.Count)
         Assert.Equal("a.afs", Main.RecentFiles.DropDownItems(0).Text)
 
         File.WriteAllText(Path.Combine(Temp, "old.tmp"), "x")
