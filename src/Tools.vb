@@ -631,6 +631,7 @@ Public Class Tools
                         End If
 
                         If Height = 32 Or Height = 24 Then
+                            _hasPalette = False
                             Dim bmp As New Bitmap(Width, b_width)
                             Dim tmp As Byte() = New Byte(3) {}
                             input.Seek(start, SeekOrigin.Begin)

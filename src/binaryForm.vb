@@ -3,6 +3,10 @@
 ''' </summary>
 Public Class binaryForm
     Private blockIndex As Integer
+    ''' <summary>
+    ''' True when the block was read as a string table.
+    ''' </summary>
+    Public ReadOnly opened As Boolean
 
     Sub New(ByVal index As Integer)
         ' This call is required by the designer.
@@ -10,7 +14,7 @@ Public Class binaryForm
 
         blockIndex = index
         Tools.stringlist = Stringlist
-        Tools.binary.str.read(Tools.binary._subfiles(index))
+        opened = CBool(Tools.binary.str.read(Tools.binary._subfiles(index)))
     End Sub
 
     Private Sub Stringlist_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Stringlist.DoubleClick

@@ -18,6 +18,10 @@ Public Class mainForm
         App.reGen()
         _tools = New Tools(MainList, Datalist, imageList)
         blockIndex = -1
+        texture = Nothing
+        picture.Image = Nothing
+        lblInfo.Text = "-"
+        palettePanel.Controls.Clear()
         lblFilename.Text = filepath
         _tools.runFile(filepath)
         config.recentFiles(filepath)
@@ -71,8 +75,8 @@ Public Class mainForm
         End Using
     End Sub
 
-    Private Sub MainList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MainList.Click
-        If CType(config.readvalue("ClickModes", "OpenFile"), Boolean) Then openEntry()
+    Private Sub MainList_MouseClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles MainList.MouseClick
+        If e.Button = Windows.Forms.MouseButtons.Left AndAlso CType(config.readvalue("ClickModes", "OpenFile"), Boolean) Then openEntry()
     End Sub
 
     Private Sub MainList_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MainList.DoubleClick
@@ -86,8 +90,8 @@ Public Class mainForm
         End If
     End Sub
 
-    Private Sub Datalist_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Datalist.Click
-        If CType(config.readvalue("ClickModes", "OpenBlock"), Boolean) Then openBlock()
+    Private Sub Datalist_MouseClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Datalist.MouseClick
+        If e.Button = Windows.Forms.MouseButtons.Left AndAlso CType(config.readvalue("ClickModes", "OpenBlock"), Boolean) Then openBlock()
     End Sub
 
     Private Sub Datalist_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Datalist.DoubleClick
@@ -113,7 +117,7 @@ Public Class mainForm
         Dim index As Integer = Datalist.SelectedIndices(0)
         If Tools.binary._subtypes(index) = "STR" Then
             Using strings As New binaryForm(index)
-                strings.ShowDialog(Me)
+                If strings.opened Then strings.ShowDialog(Me)
             End Using
             Exit Sub
         End If
