@@ -93,4 +93,44 @@ Public Class TextureTests
         Assert.Equal({"ERROR : Invalid Transparent Table"}, Answer(Sub() Main.importTexture(0, Png8(4, 2, 16))))
         Assert.Equal(before, Tools.binary._subfiles(0).ToArray())
     End Sub
+
+    <Fact>
+    Public Sub OpeningABlockShowsItsPictureInfoPaletteAndZoom()
+        Reset()
+        Main.openFile(Save(Wesys({Block(Png32(4, 3)), Block(Png8(40, 20, 256))}), "textures.bin"))
+        Main.Datalist.Items(1).Selected = True
+        Main.openBlock()
+        Assert.Equal(40, Main.picture.Image.Width)
+        Assert.Contains("Bits : 8", Main.lblInfo.Text)
+        Assert.Equal(256, Main.palettePanel.Controls.Count)
+        Main.zoom.Value = 5
+        Assert.Equal(New Size(60, 30), Main.picture.Image.Size)
+        Main.Datalist.Items(0).Selected = True
+        Main.openBlock()
+        Assert.Equal(New Size(4, 3), Main.picture.Image.Size)
+        Assert.Empty(Main.palettePanel.Controls)
+    End Sub
+
+    <Fact>
+    Public Sub ABlockOpensInTheHexEditorOrTellsWhyNot()
+        OpenTextures()
+        Dim folder As String = NewFolder()
+        Dim editor As String = Path.Combine(folder, "hexedit.sh")
+        File.WriteAllText(editor, "#!/bin/sh" & vbLf & "cp ""$1"" " & folder & "/opened" & vbLf)
+        Process.Start("chmod", "+x " & editor).WaitForExit()
+        config.writevalue("HexEditor", "Path", editor)
+        Main.Datalist.Items(0).Selected = True
+        Main.btnHexEditor.PerformClick()
+        Dim opened As String = Path.Combine(folder, "opened")
+        For i As Integer = 1 To 50
+            If File.Exists(opened) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.Equal(Tools.binary._subfiles(0).ToArray(), File.ReadAllBytes(opened))
+
+        config.writevalue("HexEditor", "Path", "none")
+        Dim messages As List(Of String) = Answer(Sub() Main.btnHexEditor.PerformClick())
+        Assert.Single(messages)
+        Assert.StartsWith("ERROR : ", messages(0))
+    End Sub
 End Class
