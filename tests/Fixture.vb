@@ -22,8 +22,10 @@ Public Module Fixture
         Get
             Dim form As mainForm = Global.Data_Explore_Studio.My.MyProject.Forms.mainForm
             If Not form.Visible Then
-                ' No tray icon in tests: its balloon outlives the display at the runner's exit.
+                ' No tray icon in tests, and no finalizer for it: at the runner's exit that would reach
+                ' for a display already gone.
                 form.Notify.Visible = False
+                GC.SuppressFinalize(form.Notify)
                 form.Show()
             End If
             Return form
