@@ -1,6 +1,5 @@
 ' Test helpers: a fresh Appdata, the program's main window, answers to message boxes, and the
 ' files (AFS archives, WESYS binaries, textures, string tables) that the tests open.
-Imports System.Text
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 

@@ -2,10 +2,6 @@
 '
 ' Files are read and written with managed IO (so MONO_IOMAP applies) and decoded/encoded in memory by
 ' libfreeimage.so.3. Row order is FreeImage's own: row 0 is the bottom row of the picture.
-Imports System.Drawing
-Imports System.Drawing.Imaging
-Imports System.IO
-Imports System.Runtime.InteropServices
 
 Namespace FreeImageAPI
 

@@ -1,7 +1,4 @@
 ' Stand-in for NBidi: the one call strForm.vb makes, handed on to Debian's libfribidi0 (fribidi_log2vis).
-Imports System.Collections.Generic
-Imports System.Runtime.InteropServices
-Imports System.Text
 
 Namespace NBidi
 

@@ -1,8 +1,4 @@
 ' Stand-in for Telerik.WinControls: plain WinForms controls with the members this program's forms use.
-Imports System.ComponentModel
-Imports System.Drawing
-Imports System.Text.RegularExpressions
-Imports System.Windows.Forms
 
 Namespace Telerik.WinControls
 

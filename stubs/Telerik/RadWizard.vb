@@ -1,8 +1,4 @@
 ' Stand-in for Telerik's RadWizard: shows one page's content panel at a time under a title header and above a Back/Next/Finish/Cancel bar.
-Imports System.Collections.ObjectModel
-Imports System.ComponentModel
-Imports System.Drawing
-Imports System.Windows.Forms
 
 Namespace Telerik.WinControls.UI
 

@@ -5,11 +5,6 @@
 ' request target's path (absolute URI as sent to a proxy, or a plain path):
 '   "/"         -> 200 with a short text body (the connection probe to http://www.google.com/)
 '   other path  -> the file named by the last path segment from the folder (e.g. /DES/up.txt -> up.txt), else 404
-Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Text
-Imports System.Threading
 
 Module Program
 
