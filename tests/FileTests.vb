@@ -8,7 +8,7 @@ Public Class FileTests
     Private ReadOnly table As Byte() = StringTable(5, "one", "two")
 
     Private Function Subfiles() As Byte()()
-        Return {Texture(), model, table}
+        Return {Texture(), model, table, Plain(Texture())}
     End Function
 
     Private Shared Function Listed() As String()
@@ -33,29 +33,29 @@ Public Class FileTests
 
     <Fact>
     Public Sub OpensPlainAndPackedBinariesWithTheirSubFilesAndTypes()
-        For Each data As Byte() In {Wesys(Subfiles(), {Nothing, Nothing, "names"}), Packed(Subfiles(), {Nothing, Nothing, "names"})}
+        For Each data As Byte() In {Wesys(Subfiles(), {Nothing, Nothing, "names", Nothing}), Packed(Subfiles(), {Nothing, Nothing, "names", Nothing})}
             Reset()
             Main.openFile(Save(data, "file.bin"))
-            Assert.Equal({"unnamed_0.dat", "unnamed_1.dat", "names"}, Listed())
-            Assert.Equal({"WE00", "KTMDL", "STR"}, Tools.binary._subtypes)
+            Assert.Equal({"unnamed_0.dat", "unnamed_1.dat", "names", "unnamed_3.dat"}, Listed())
+            Assert.Equal({"WE00", "KTMDL", "STR", "WESYS"}, Tools.binary._subtypes)
             Assert.Equal(Subfiles(), Blocks())
-            Assert.Equal(3, Main.imageList.Images.Count)
+            Assert.Equal(4, Main.imageList.Images.Count)
             Assert.Equal("names", Main.Datalist.Items(2).ImageKey)
-            Assert.Equal("3 items loaded", Main.lblDataBlockcount.Text)
+            Assert.Equal("4 items loaded", Main.lblDataBlockcount.Text)
             Assert.Equal(data(2) = 1, Tools.binary._unzlibed)
         Next
     End Sub
 
     <Fact>
     Public Sub SavedBinariesOpenAgainToTheSameSubFilesPackedAsBefore()
-        For Each data As Byte() In {Wesys(Subfiles(), {Nothing, Nothing, "names"}), Packed(Subfiles(), {Nothing, Nothing, "names"})}
+        For Each data As Byte() In {Wesys(Subfiles(), {Nothing, Nothing, "names", Nothing}), Packed(Subfiles(), {Nothing, Nothing, "names", Nothing})}
             Reset()
             Main.openFile(Save(data, "file.bin"))
             Dim target As String = Path.Combine(NewFolder(), "saved.bin")
             Main.saveFile(target)
             Assert.Equal(data(2), File.ReadAllBytes(target)(2))
             Main.openFile(target)
-            Assert.Equal({"unnamed_0.dat", "unnamed_1.dat", "names"}, Listed())
+            Assert.Equal({"unnamed_0.dat", "unnamed_1.dat", "names", "unnamed_3.dat"}, Listed())
             Assert.Equal(Subfiles(), Blocks())
         Next
     End Sub
@@ -64,12 +64,12 @@ Public Class FileTests
     Public Sub AnAfsEntryOpensAndSavesBackWithTheOtherEntriesUnchanged()
         Reset()
         Dim first As Byte() = {1, 2, 3}, last As Byte() = {9, 8, 7, 6}
-        Dim archive As String = Save(Afs(first, Packed(Subfiles(), {Nothing, Nothing, "names"}), last), "a.afs")
+        Dim archive As String = Save(Afs(first, Packed(Subfiles(), {Nothing, Nothing, "names", Nothing}), last), "a.afs")
         Main.openFile(archive)
         Main.MainList.Items(1).Selected = True
         Assert.Equal(1, Main.MainList.SelectedIndices.Count)
         Main.openEntry()
-        Assert.Equal({"unnamed_0.dat", "unnamed_1.dat", "names"}, Listed())
+        Assert.Equal({"unnamed_0.dat", "unnamed_1.dat", "names", "unnamed_3.dat"}, Listed())
         Assert.Equal(3, Main.MainList.Items.Count)
         Assert.Equal(archive, Main.lblFilename.Text)
 

@@ -119,14 +119,18 @@ Public Module Fixture
 
     ''' <summary>A WESYS binary: the 16-byte header (00 01 00 WESYS, body length, 0) and the body.</summary>
     Public Function Wesys(ByVal subfiles As Byte()(), Optional ByVal names As String() = Nothing) As Byte()
-        Dim b As Byte() = Body(subfiles, names)
+        Return Plain(Body(subfiles, names))
+    End Function
+
+    ''' <summary>The 16-byte header of an unpacked WESYS, then body.</summary>
+    Public Function Plain(ByVal body As Byte()) As Byte()
         Dim m As New MemoryStream
         Dim w As New BinaryWriter(m)
         w.Write(New Byte() {0, 1, 0})
         w.Write(Encoding.ASCII.GetBytes("WESYS"))
-        w.Write(b.Length)
+        w.Write(body.Length)
         w.Write(0)
-        w.Write(b)
+        w.Write(body)
         Return m.ToArray()
     End Function
 
