@@ -432,7 +432,7 @@ Namespace Telerik.WinControls.UI
     End Class
 
     ''' <summary>
-    ''' A progress bar that runs a marquee between StartWaiting and StopWaiting.
+    ''' A progress bar that runs a marquee from StartWaiting on.
     ''' </summary>
     Public Class RadWaitingBar
         Inherits ProgressBar
@@ -444,10 +444,6 @@ Namespace Telerik.WinControls.UI
         Public Sub StartWaiting()
             MarqueeAnimationSpeed = 30
             Style = ProgressBarStyle.Marquee
-        End Sub
-
-        Public Sub StopWaiting()
-            Style = ProgressBarStyle.Blocks
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
