@@ -122,6 +122,7 @@ Partial Class configForm
         '
         'tempFolder
         '
+        Me.tempFolder.DialogType = Telerik.WinControls.UI.BrowseEditorDialogType.FolderBrowseDialog
         Me.tempFolder.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.tempFolder.Location = New System.Drawing.Point(10, 20)

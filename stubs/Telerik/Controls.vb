@@ -71,6 +71,11 @@ Namespace Telerik.WinControls.UI
         Stack
     End Enum
 
+    Public Enum BrowseEditorDialogType
+        OpenFileDialog
+        FolderBrowseDialog
+    End Enum
+
     Public Class StateChangedEventArgs
         Inherits EventArgs
 
@@ -477,6 +482,8 @@ Namespace Telerik.WinControls.UI
 
         Public Property ThemeName As String
 
+        Public Property DialogType As BrowseEditorDialogType = BrowseEditorDialogType.OpenFileDialog
+
         Public Property Value As String
             Get
                 Return _pathBox.Text
@@ -487,6 +494,12 @@ Namespace Telerik.WinControls.UI
         End Property
 
         Private Sub BrowseButton_Click(sender As Object, e As EventArgs)
+            If DialogType = BrowseEditorDialogType.FolderBrowseDialog Then
+                Using folderDialog As New FolderBrowserDialog()
+                    If folderDialog.ShowDialog(Me) = DialogResult.OK Then Value = folderDialog.SelectedPath
+                End Using
+                Return
+            End If
             Using dialog As New OpenFileDialog()
                 If dialog.ShowDialog(Me) = DialogResult.OK Then Value = dialog.FileName
             End Using
