@@ -1153,18 +1153,14 @@ Public Class Tools
 
                 Dim destLen As Integer = compressBoundOF(Info.Length)
                 Dim destInfo(destLen - 1) As Byte
-                CompressByteArray(destInfo, destInfo.Length, Info, Info.Length)
+                CompressByteArray(destInfo, destLen, Info, Info.Length)
 
                 Dim filepath As String = App.config.readvalue("TemporaryFolder", "Path") & "\file.tmp"
                 File.WriteAllBytes(filepath, destInfo)
 
                 Dim reader As New BinaryReader(File.OpenRead(filepath))
 
-                Dim i As Long = reader.ReadInt64
-                While i <> 0
-                    i = reader.ReadInt64
-                End While
-                Dim size As Integer = reader.BaseStream.Position
+                Dim size As Integer = destLen
 
                 reader.BaseStream.Seek(0, SeekOrigin.Begin)
                 ReDim destInfo(size)

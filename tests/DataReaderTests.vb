@@ -18,8 +18,20 @@ Public Class DataReaderTests
     Public Sub EndOfFileAndNegativeOffsets()
         Assert.Equal(New Byte() {&H42}, DataReader.ReadData(file, 13, 5L, New Byte() {}))
         Assert.Empty(DataReader.ReadData(file, 20, 5L, New Byte() {}))
-        ' A throwing read leaves its file open, so each one gets a file of its own.
-        Assert.Throws(Of EndOfStreamException)(Function() DataReader.ReadData(Save(New Byte() {1}, "a.bin"), 1, CByte(0)))
-        Assert.ThrowsAny(Of IOException)(Function() DataReader.ReadData(Save(New Byte() {1}, "b.bin"), -1, 0))
+        Dim one As String = Save(New Byte() {1, 2, 3}, "a.bin")
+        Assert.Throws(Of EndOfStreamException)(Function() DataReader.ReadData(one, 3, CByte(0)))
+        Assert.Throws(Of EndOfStreamException)(Function() DataReader.ReadData(one, 2, CShort(0)))
+        Assert.Throws(Of EndOfStreamException)(Function() DataReader.ReadData(one, 0, 0))
+        Assert.Throws(Of EndOfStreamException)(Function() DataReader.ReadData(one, 0, 0L))
+        Assert.ThrowsAny(Of IOException)(Function() DataReader.ReadData(one, -1, 0))
+        ' A throwing read leaves no handle behind: the file opens for writing with no sharing.
+        IO.File.Open(one, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
+    End Sub
+
+    <Fact>
+    Public Sub ReadsAFileThatAnotherWriterHoldsOpen()
+        Using writer As New FileStream(file, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+            Assert.Equal(CByte(3), DataReader.ReadData(file, 2, CByte(0)))
+        End Using
     End Sub
 End Class

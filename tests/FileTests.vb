@@ -61,6 +61,20 @@ Public Class FileTests
     End Sub
 
     <Fact>
+    Public Sub APackedSubFileOfNoiseWithAZeroRunSavesWhole()
+        ' Noise is stored as it is, so the packed bytes hold the zeros too.
+        Dim noise(599) As Byte
+        Call New Random(1).NextBytes(noise)
+        Array.Clear(noise, 100, 16)
+        Reset()
+        Main.openFile(Save(Packed({noise}), "noise.bin"))
+        Dim target As String = Path.Combine(NewFolder(), "saved.bin")
+        Main.saveFile(target)
+        Main.openFile(target)
+        Assert.Equal({noise}, Blocks())
+    End Sub
+
+    <Fact>
     Public Sub AnAfsEntryOpensAndSavesBackWithTheOtherEntriesUnchanged()
         Reset()
         Dim first As Byte() = {1, 2, 3}, last As Byte() = {9, 8, 7, 6}
