@@ -58,6 +58,13 @@ Public Class afsGenWizard
           App.notify("Generated Successfully", 5000, ToolTipIcon.Info)
           ' Index 2 is the completion page, from the order pages are added in the designer.
           RadWizard1.SelectedPage = RadWizard1.Pages(2)
+        Else
+          ' A failed merge has shown its error: the settings page stays, to be left or tried again.
+          RadWizard1.CancelButton.Enabled = True
+          RadWizard1.BackButton.Enabled = True
+          RadWaitingBar1.StopWaiting()
+          RadWaitingBar1.Visible = False
+          RadWizard1.SelectPreviousPage()
         End If
       End If
     End If
@@ -73,8 +80,9 @@ Public Class afsGenWizard
   End Sub
 
   Private Sub btnSaveAfs_Click(sender As System.Object, e As System.EventArgs) Handles btnSaveAfs.Click
-    App.Filemanager.Save("SAVE AFS", "PES IMG Archive (*.img)|*.img|PES AFS Archive (*.afs)|*.afs", "", False, "File Successfully Saved")
-    txtSaveAfs.Text = App.Filemanager._savepath
+    If App.Filemanager.Save("SAVE AFS", "PES IMG Archive (*.img)|*.img|PES AFS Archive (*.afs)|*.afs", "", False, "File Successfully Saved") Then
+      txtSaveAfs.Text = App.Filemanager._savepath
+    End If
   End Sub
 
 End Class

@@ -79,6 +79,20 @@ Public Class AfsEditorTests
     End Sub
 
     <Fact>
+    Public Sub AFailedMergeLeavesTheWizardOnItsPageToBeLeftOrRetried()
+        Dim folder As String = NewFolder()
+        File.WriteAllBytes(Path.Combine(folder, "1.bin"), {1})
+        Dim w As afsGenWizard = Wizard(2, folder, Path.Combine(NewFolder(), "new.afs"))
+        Assert.Single(Answer(Sub() w.RadWizard1.PerformNext()))
+        Assert.Same(w.WizardPage1, w.RadWizard1.SelectedPage)
+        Assert.True(w.RadWizard1.CancelButton.Enabled AndAlso w.RadWizard1.BackButton.Enabled)
+        Assert.False(w.RadWaitingBar1.Visible)
+        File.WriteAllBytes(Path.Combine(folder, "2.bin"), {2})
+        w.RadWizard1.PerformNext()
+        Assert.Same(w.RadWizard1.Pages(2), w.RadWizard1.SelectedPage)
+    End Sub
+
+    <Fact>
     Public Sub TheWizardRefusesAnEmptySavePath()
         Dim w As afsGenWizard = Wizard(2, Nothing, "")
         Assert.Equal({"ERROR : Save Path can't be null"}, Answer(Sub() w.RadWizard1.PerformNext()))

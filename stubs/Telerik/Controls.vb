@@ -437,7 +437,7 @@ Namespace Telerik.WinControls.UI
     End Class
 
     ''' <summary>
-    ''' A progress bar that runs a marquee from StartWaiting on.
+    ''' A progress bar that runs a marquee between StartWaiting and StopWaiting.
     ''' </summary>
     Public Class RadWaitingBar
         Inherits ProgressBar
@@ -449,6 +449,10 @@ Namespace Telerik.WinControls.UI
         Public Sub StartWaiting()
             MarqueeAnimationSpeed = 30
             Style = ProgressBarStyle.Marquee
+        End Sub
+
+        Public Sub StopWaiting()
+            Style = ProgressBarStyle.Blocks
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
