@@ -79,7 +79,7 @@ Public Class Tools
             Else
                 memory_.Seek(0, SeekOrigin.Begin)
                 Dim len As Integer = memory_.Length
-                Dim writer As New BinaryWriter(File.Open(savepath, FileMode.OpenOrCreate))
+                Dim writer As New BinaryWriter(File.Open(savepath, FileMode.Create))
                 writer.Write(Convert.ToByte(&H0))
                 writer.Write(Convert.ToByte(&H1))
                 writer.Write(Convert.ToByte(&H0))
@@ -96,7 +96,7 @@ Public Class Tools
                 writer.Write(buffer, 0, buffer.Length)
                 writer.Close()
             End If
-            afs.merge(mainForm.lblFilename.Text, File.ReadAllBytes(savepath), mainlist.Items.Count, mainlist.SelectedIndices.Item(0))
+            If IsNothing(afs.merge(mainForm.lblFilename.Text, File.ReadAllBytes(savepath), mainlist.Items.Count, mainlist.SelectedIndices.Item(0))) Then Exit Sub
             If System.IO.File.Exists(savefile) Then
                 Kill(savefile)
             End If
@@ -153,9 +153,10 @@ Public Class Tools
     Public Class afs
         Public Shared _afs As Boolean = False
         Public Shared Function split(ByVal filepath As String)
+            Dim reader As FileStream = Nothing
             Try
                 If filepath.Length <= 0 Then Exit Function
-                Dim reader As New FileStream(filepath, FileMode.Open)
+                reader = New FileStream(filepath, FileMode.Open, FileAccess.Read)
                 reader.Seek(0, SeekOrigin.Begin)
                 Dim mem As BinaryReader = New BinaryReader(reader)
 
@@ -178,6 +179,7 @@ Public Class Tools
                 reader.Close()
                 _afs = True
             Catch ex As Exception
+                If reader IsNot Nothing Then reader.Close()
                 MsgBox("ERROR : " & ex.Message, vbCritical)
             End Try
         End Function
@@ -188,7 +190,7 @@ Public Class Tools
                 If File.Exists(saveFile) Then
                     Kill(saveFile)
                 End If
-                Dim mainFile As New BinaryReader(File.Open(_mainFile, FileMode.Open))
+                Dim mainFile As New BinaryReader(File.OpenRead(_mainFile))
                 Dim outStream As New BinaryWriter(File.Open(saveFile, FileMode.OpenOrCreate))
                 Dim size, position, table As Integer
 
@@ -302,7 +304,7 @@ Public Class Tools
         Public Shared Function exportbin(ByVal filepath As String, ByVal index As Integer, ByVal savepath As String)
             Try
                 If FileLen(filepath) <= 0 Then Exit Function
-                Dim Reader As New BinaryReader(File.Open(filepath, FileMode.Open))
+                Dim Reader As New BinaryReader(File.OpenRead(filepath))
                 Reader.BaseStream.Seek(8 + (index * 8), SeekOrigin.Begin)
                 Dim Position, Length As Integer
                 Dim buffer() As Byte
@@ -362,6 +364,7 @@ Public Class Tools
                         Throw New InvalidDataException("Invalid sub-file entry")
                     End If
                     name = "unnamed_" & j & ".dat"
+                    hasname = False
 
                     input.Seek(Position, SeekOrigin.Begin)
                     ReDim buffer(Length - 1)
@@ -730,6 +733,8 @@ Public Class Tools
                                         Next
                                     Next
                             End Select
+                            FreeImage.Unload(image)
+                            imgP.Dispose()
                     End Select
 
                     memory_.Seek(0, SeekOrigin.Begin)
@@ -770,8 +775,9 @@ Public Class Tools
                     Try
                         input.Save(memoryS, System.Drawing.Imaging.ImageFormat.Png)
                         memoryS.Seek(0, SeekOrigin.Begin)
-                        Dim x As FIBITMAP = FreeImage.LoadFromStream(memoryS, FREE_IMAGE_LOAD_FLAGS.DEFAULT)
-                        x = FreeImage.ConvertTo32Bits(x)
+                        Dim source As FIBITMAP = FreeImage.LoadFromStream(memoryS, FREE_IMAGE_LOAD_FLAGS.DEFAULT)
+                        Dim x As FIBITMAP = FreeImage.ConvertTo32Bits(source)
+                        FreeImage.Unload(source)
                         FreeImage.Save(FREE_IMAGE_FORMAT.FIF_PNG, x, _savepath, FREE_IMAGE_SAVE_FLAGS.DEFAULT)
                         FreeImage.Unload(x)
                         Return True
@@ -786,8 +792,9 @@ Public Class Tools
                     Try
                         input.Save(memoryS, System.Drawing.Imaging.ImageFormat.Png)
                         memoryS.Seek(0, SeekOrigin.Begin)
-                        Dim x As FIBITMAP = FreeImage.LoadFromStream(memoryS, FREE_IMAGE_LOAD_FLAGS.DEFAULT)
-                        x = FreeImage.ConvertTo24Bits(x)
+                        Dim source As FIBITMAP = FreeImage.LoadFromStream(memoryS, FREE_IMAGE_LOAD_FLAGS.DEFAULT)
+                        Dim x As FIBITMAP = FreeImage.ConvertTo24Bits(source)
+                        FreeImage.Unload(source)
                         FreeImage.Save(FREE_IMAGE_FORMAT.FIF_PNG, x, _savepath, FREE_IMAGE_SAVE_FLAGS.DEFAULT)
                         FreeImage.Unload(x)
                         Return True
@@ -802,8 +809,9 @@ Public Class Tools
                     Try
                         input.Save(memoryS, System.Drawing.Imaging.ImageFormat.Png)
                         memoryS.Seek(0, SeekOrigin.Begin)
-                        Dim x As FIBITMAP = FreeImage.LoadFromStream(memoryS, FREE_IMAGE_LOAD_FLAGS.DEFAULT)
-                        x = FreeImage.ConvertTo8Bits(x)
+                        Dim source As FIBITMAP = FreeImage.LoadFromStream(memoryS, FREE_IMAGE_LOAD_FLAGS.DEFAULT)
+                        Dim x As FIBITMAP = FreeImage.ConvertTo8Bits(source)
+                        FreeImage.Unload(source)
                         FreeImage.Save(FREE_IMAGE_FORMAT.FIF_PNG, x, _savepath, FREE_IMAGE_SAVE_FLAGS.DEFAULT)
                         FreeImage.Unload(x)
                         Return True
@@ -870,6 +878,7 @@ Public Class Tools
                                         End If
                                     End If
                             End Select
+                            img.Dispose()
                             FreeImage.Unload(fiImage)
                             Dim bmp As New Bitmap(path)
                             Return bmp
@@ -895,6 +904,7 @@ Public Class Tools
                         Throw New InvalidDataException("Invalid string table")
                     End If
 
+                    ReDim lvitems(Count - 1)
                     For i = 0 To Count - 1
                         input.Seek(8 + (i * 12), SeekOrigin.Begin)
                         Length = reader.ReadInt32
@@ -903,7 +913,6 @@ Public Class Tools
                         input.Seek(Position, SeekOrigin.Begin)
                         Name = DESFile.getName(input)
 
-                        ReDim lvitems(Count - 1)
                         lvitems(i) = stringlist.Items.Add(Length)
                         lvitems(i).SubItems.Add(Name)
                     Next
@@ -958,7 +967,7 @@ Public Class Tools
             Try
                 Dim cheadu As Boolean = False
                 Dim tmp As Byte()
-                Dim reader As New BinaryReader(File.Open(filepath, FileMode.Open))
+                Dim reader As New BinaryReader(File.OpenRead(filepath))
                 reader.BaseStream.Seek(0, SeekOrigin.Begin)
                 ReDim tmp(2)
                 reader.Read(tmp, 0, tmp.Length)
@@ -1096,6 +1105,8 @@ Public Class Tools
             Dim bms As Bitmap = New Bitmap(width, height)
             Dim g As Graphics = Graphics.FromImage(bms)
             g.DrawImage(bm, 0, 0, bms.Width, bms.Height)
+            g.Dispose()
+            bm.Dispose()
             Return bms
         End Function
 

@@ -41,7 +41,7 @@ Public Class afsForm
         ''' <param name="filepath">File Path</param>
         Public Shared Function split(ByVal filepath As String) As Boolean
             Try
-                Using reader As New BinaryReader(File.Open(filepath, FileMode.Open))
+                Using reader As New BinaryReader(File.OpenRead(filepath))
                     reader.BaseStream.Seek(4, SeekOrigin.Begin)
                     Dim count As Integer = reader.ReadInt32
                     If count < 0 OrElse 12L + count * 8L > reader.BaseStream.Length Then

@@ -140,7 +140,10 @@ Public Class App
             Dim g As System.Drawing.Graphics
             g = Drawing.Graphics.FromImage(myBmp)
             g.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
+            g.Dispose()
+            Dim oldBmp As Drawing.Image = picture.Image
             picture.Image = myBmp
+            If oldBmp IsNot Nothing AndAlso oldBmp IsNot _image Then oldBmp.Dispose()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
@@ -246,7 +249,7 @@ Public Class App
                 _syncFile.DownloadFile("http://updates.example/DES/up.txt", config.readvalue("TemporaryFolder", "Path") & "\up.txt")
                 Dim _path As String = config.readvalue("TemporaryFolder", "Path") & "\up.txt"
                 config.path = _path
-                If config.readvalue("Version", "ver").Contains(Application.ProductVersion) Then
+                If config.readvalue("Version", "ver") = Application.ProductVersion Then
                     FileSystem.Kill(_path)
                     config.path = Nothing
                     Return False
