@@ -246,7 +246,7 @@ Public Class App
                     Exit Function
                 End If
                 Dim _syncFile As New System.Net.WebClient
-                _syncFile.DownloadFile("http://updates.example/DES/up.txt", config.readvalue("TemporaryFolder", "Path") & "\up.txt")
+                _syncFile.DownloadFile("https://updates.example/DES/up.txt", config.readvalue("TemporaryFolder", "Path") & "\up.txt")
                 Dim _path As String = config.readvalue("TemporaryFolder", "Path") & "\up.txt"
                 config.path = _path
                 If config.readvalue("Version", "ver") = Application.ProductVersion Then

@@ -56,8 +56,12 @@ Public Class SettingsTests
         Using server As Process = Process.Start(New ProcessStartInfo("mono", "UpdateSite.exe 8097 " & folder) With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Try
                 server.StandardOutput.ReadLine()
+                ' As on a machine that trusts the stand-in site's self-signed certificate.
+                Dim trusted As New Security.Cryptography.X509Certificates.X509Certificate2("updates.example.crt")
+                Net.ServicePointManager.ServerCertificateValidationCallback = Function(sender, certificate, chain, errors) trusted.Equals(certificate)
                 Return CBool(config.Update.check())
             Finally
+                Net.ServicePointManager.ServerCertificateValidationCallback = Nothing
                 server.Kill()
             End Try
         End Using

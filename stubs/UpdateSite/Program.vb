@@ -4,11 +4,16 @@
 ' Point the program at it with http_proxy=http://127.0.0.1:PORT/ . Each GET is answered by the
 ' request target's path (absolute URI as sent to a proxy, or a plain path):
 '   "/"         -> 200 with a short text body (the connection probe to http://www.google.com/)
-'   other path  -> the file named by the last path segment from the folder (e.g. /DES/up.txt -> up.txt), else 404
+'   other path  -> over HTTPS only (a CONNECT tunnel): the file named by the last path segment from the
+'                  folder (e.g. /DES/up.txt -> up.txt), else 404; over plain HTTP, 404
+' The tunnel's TLS uses a self-signed certificate for updates.example, made anew at each start; its
+' key stays in memory, and the certificate is written beside the exe (updates.example.crt) for the
+' client to trust.
 
 Module Program
 
     Private folder As String
+    Private certificate As X509Certificate2
 
     Function Main(args As String()) As Integer
         Dim port As Integer = 8089
@@ -18,6 +23,7 @@ Module Program
         End If
         folder = If(args.Length > 1, args(1), AppDomain.CurrentDomain.BaseDirectory)
         folder = Path.GetFullPath(folder)
+        certificate = SiteCertificate(AppDomain.CurrentDomain.BaseDirectory)
 
         Dim listener As New TcpListener(IPAddress.Loopback, port)
         listener.Start()
@@ -33,14 +39,18 @@ Module Program
         Try
             Using client
                 client.ReceiveTimeout = 10000
-                Dim stream As NetworkStream = client.GetStream()
-                Dim requestLine As String = ReadLine(stream)
+                Dim stream As Stream = client.GetStream()
+                Dim requestLine As String = ReadRequest(stream)
+                Dim secure As Boolean = requestLine IsNot Nothing AndAlso requestLine.StartsWith("CONNECT ")
+                If secure Then
+                    Dim established As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 200 Connection established" & vbCrLf & vbCrLf)
+                    stream.Write(established, 0, established.Length)
+                    Dim tls As New SslStream(stream)
+                    tls.AuthenticateAsServer(certificate)
+                    stream = tls
+                    requestLine = ReadRequest(stream)
+                End If
                 If requestLine Is Nothing Then Return
-                ' Skip the headers up to the empty line.
-                Dim header As String = ReadLine(stream)
-                While header IsNot Nothing AndAlso header.Length > 0
-                    header = ReadLine(stream)
-                End While
 
                 Dim parts As String() = requestLine.Split(" "c)
                 If parts.Length < 2 Then
@@ -60,7 +70,7 @@ Module Program
                            name.IndexOfAny(Path.GetInvalidFileNameChars()) < 0 AndAlso name.IndexOf("\"c) < 0 Then
                             file = Path.Combine(folder, name)
                         End If
-                        If file IsNot Nothing AndAlso IO.File.Exists(file) Then
+                        If secure AndAlso file IsNot Nothing AndAlso IO.File.Exists(file) Then
                             Respond(stream, 200, "OK", IO.File.ReadAllBytes(file))
                             status = 200
                         Else
@@ -76,6 +86,39 @@ Module Program
             Console.Error.WriteLine("error: " & ex.Message)
         End Try
     End Sub
+
+    ' The request line, its headers skipped up to the empty line; Nothing at end of stream.
+    Private Function ReadRequest(stream As Stream) As String
+        Dim requestLine As String = ReadLine(stream)
+        Dim header As String = requestLine
+        While header IsNot Nothing AndAlso header.Length > 0
+            header = ReadLine(stream)
+        End While
+        Return requestLine
+    End Function
+
+    ' A new self-signed certificate for updates.example with its key; the certificate is written to folder.
+    Private Function SiteCertificate(folder As String) As X509Certificate2
+        Dim key As New RSACryptoServiceProvider(2048)
+        Dim builder As New Mono.Security.X509.X509CertificateBuilder(3)
+        builder.SerialNumber = Guid.NewGuid().ToByteArray()
+        builder.IssuerName = "CN=updates.example"
+        builder.SubjectName = "CN=updates.example"
+        builder.SubjectPublicKey = key
+        builder.NotBefore = DateTime.UtcNow.AddDays(-1)
+        builder.NotAfter = DateTime.UtcNow.AddYears(1)
+        builder.Hash = "SHA256"
+        Dim raw As Byte() = builder.Sign(key)
+        IO.File.WriteAllText(Path.Combine(folder, "updates.example.crt"), "-----BEGIN CERTIFICATE-----" & vbLf &
+                             Convert.ToBase64String(raw, Base64FormattingOptions.InsertLineBreaks).Replace(vbCrLf, vbLf) & vbLf & "-----END CERTIFICATE-----" & vbLf)
+        ' PKCS #12 carries the key to SslStream, sealed with a password made for this start alone.
+        Dim password As String = Guid.NewGuid().ToString("N")
+        Dim bundle As New Mono.Security.X509.PKCS12()
+        bundle.Password = password
+        bundle.AddCertificate(New Mono.Security.X509.X509Certificate(raw))
+        bundle.AddPkcs8ShroudedKeyBag(key)
+        Return New X509Certificate2(bundle.GetBytes(), password)
+    End Function
 
     ' Path part of a request target: "http://host/a/b?q" or "/a/b?q" -> "/a/b".
     Private Function RequestPath(target As String) As String
