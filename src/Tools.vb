@@ -1166,18 +1166,8 @@ Public Class Tools
                 Dim destInfo(destLen - 1) As Byte
                 CompressByteArray(destInfo, destLen, Info, Info.Length)
 
-                Dim filepath As String = App.config.readvalue("TemporaryFolder", "Path") & "\file.tmp"
-                File.WriteAllBytes(filepath, destInfo)
-
-                Dim reader As New BinaryReader(File.OpenRead(filepath))
-
                 Dim size As Integer = destLen
-
-                reader.BaseStream.Seek(0, SeekOrigin.Begin)
-                ReDim destInfo(size)
-                destInfo = reader.ReadBytes(size)
-                reader.Close()
-                Kill(filepath)
+                ReDim Preserve destInfo(size - 1)
                 Dim outStream As BinaryWriter
                 If xboxfile Then
                     outStream = New BinaryWriter(memory_)
