@@ -42,7 +42,6 @@ Public Class afsGenWizard
         RadWizard1.BackButton.Enabled = False
         RadWaitingBar1.Visible = True
         RadWaitingBar1.StartWaiting()
-        Dim pass As Boolean = False
         Dim result As Boolean = False
         If chkImportfolder.IsChecked = False Then
           ' An empty folder path with True builds from the default contents.
@@ -56,8 +55,7 @@ Public Class afsGenWizard
           FileCopy(App.config.readvalue("TemporaryFolder", "Path") & "\_afs.tmp", txtSaveAfs.Text)
           Kill(App.config.readvalue("TemporaryFolder", "Path") & "\_afs.tmp")
           App.notify("Generated Successfully", 5000, ToolTipIcon.Info)
-          ' Index 2 is the completion page, from the order pages are added in the designer.
-          RadWizard1.SelectedPage = RadWizard1.Pages(2)
+          RadWizard1.SelectedPage = WizardCompletionPage1
         Else
           ' A failed merge has shown its error: the settings page stays, to be left or tried again.
           RadWizard1.CancelButton.Enabled = True

@@ -63,7 +63,7 @@ Public Class AfsEditorTests
         Dim target As String = Path.Combine(NewFolder(), "new.afs")
         Dim w As afsGenWizard = Wizard(2, Nothing, target)
         w.RadWizard1.PerformNext()
-        Assert.Same(w.RadWizard1.Pages(2), w.RadWizard1.SelectedPage)
+        Assert.Same(w.WizardCompletionPage1, w.RadWizard1.SelectedPage)
         Dim defaultFile As Byte() = Global.Data_Explore_Studio.My.Resources._default
         Assert.Equal({defaultFile, defaultFile}, EntriesOf(target))
         w.RadWizard1.PerformFinish()
@@ -89,7 +89,7 @@ Public Class AfsEditorTests
         Assert.False(w.RadWaitingBar1.Visible)
         File.WriteAllBytes(Path.Combine(folder, "2.bin"), {2})
         w.RadWizard1.PerformNext()
-        Assert.Same(w.RadWizard1.Pages(2), w.RadWizard1.SelectedPage)
+        Assert.Same(w.WizardCompletionPage1, w.RadWizard1.SelectedPage)
     End Sub
 
     <Fact>
