@@ -69,8 +69,7 @@ Public Class Tools
             Dim memory_ As MemoryStream = binary.merge()
             If IsNothing(memory_) Then Exit Sub
             If binary._unzlibed Then
-                Dim zstream As New MemoryStream
-                zstream = zlib.pack(memory_, False)
+                Dim zstream As MemoryStream = zlib.pack(memory_, False)
                 zstream.Seek(0, SeekOrigin.Begin)
                 Dim buffer As Byte() = New Byte(zstream.Length - 1) {}
                 zstream.Read(buffer, 0, buffer.Length)
@@ -115,8 +114,7 @@ Public Class Tools
             Dim memory_ As MemoryStream = binary.merge()
             If IsNothing(memory_) Then Exit Sub
             If binary._unzlibed Then
-                Dim zstream As New MemoryStream
-                zstream = zlib.pack(memory_, False)
+                Dim zstream As MemoryStream = zlib.pack(memory_, False)
                 zstream.Seek(0, SeekOrigin.Begin)
                 Dim buffer As Byte() = New Byte(zstream.Length - 1) {}
                 zstream.Read(buffer, 0, buffer.Length)
@@ -965,7 +963,6 @@ Public Class Tools
     Public Class DESFile
         Public Shared Function fileType(ByVal filepath As String) As String
             Try
-                Dim cheadu As Boolean = False
                 Dim tmp As Byte()
                 Dim reader As New BinaryReader(File.OpenRead(filepath))
                 reader.BaseStream.Seek(0, SeekOrigin.Begin)
@@ -1166,8 +1163,7 @@ Public Class Tools
                 Dim destInfo(destLen - 1) As Byte
                 CompressByteArray(destInfo, destLen, Info, Info.Length)
 
-                Dim size As Integer = destLen
-                ReDim Preserve destInfo(size - 1)
+                ReDim Preserve destInfo(destLen - 1)
                 Dim outStream As BinaryWriter
                 If xboxfile Then
                     outStream = New BinaryWriter(memory_)
@@ -1184,7 +1180,7 @@ Public Class Tools
                 outStream.Write(Convert.ToByte(&H53)) 'S
                 outStream.Write(Convert.ToByte(&H59)) 'Y
                 outStream.Write(Convert.ToByte(&H53)) 'S
-                outStream.Write(Convert.ToInt32(size))
+                outStream.Write(Convert.ToInt32(destLen))
                 outStream.Write(Convert.ToInt32(Info.Length))
 
                 memory_.Seek(&H10, SeekOrigin.Begin)
