@@ -131,12 +131,12 @@ Public Class App
                 _zoomFactor = -9
             End If
             ' Standard zoom is 10% of the original image
-            Dim oldZoomFactor0 As Long = CDbl(_Width) / 100 * 10
-            Dim oldZoomFactor1 As Long = CDbl(_Height) / 100 * 10
-            Dim newZoomFactor0 As Long = CDbl(_Width) + (_zoomFactor * oldZoomFactor0)
-            Dim newZoomFactor1 As Long = CDbl(_Height) + (_zoomFactor * oldZoomFactor1)
+            Dim widthStep As Long = CDbl(_Width) / 100 * 10
+            Dim heightStep As Long = CDbl(_Height) / 100 * 10
+            Dim newWidth As Long = CDbl(_Width) + (_zoomFactor * widthStep)
+            Dim newHeight As Long = CDbl(_Height) + (_zoomFactor * heightStep)
 
-            Dim myBmp As New Drawing.Bitmap(_image, CType(Int(newZoomFactor0), Integer), CType(Int(newZoomFactor1), Integer))
+            Dim myBmp As New Drawing.Bitmap(_image, CInt(newWidth), CInt(newHeight))
             Dim g As System.Drawing.Graphics
             g = Drawing.Graphics.FromImage(myBmp)
             g.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
@@ -170,9 +170,9 @@ Public Class App
         Public Shared Function readvalue(ByVal section As String, ByVal key As String) As String
             Dim RetVal As New System.Text.StringBuilder(255)
             If Not IsNothing(path) Then
-                Dim i As Integer = GetPrivateProfileString(section, key, "", RetVal, 255, path)
+                GetPrivateProfileString(section, key, "", RetVal, 255, path)
             Else
-                Dim i As Integer = GetPrivateProfileString(section, key, "", RetVal, 255, Application.StartupPath & "\Appdata\config.ini")
+                GetPrivateProfileString(section, key, "", RetVal, 255, Application.StartupPath & "\Appdata\config.ini")
             End If
             Return RetVal.ToString
         End Function
