@@ -158,21 +158,21 @@ Public Class Tools
                 reader.Seek(0, SeekOrigin.Begin)
                 Dim mem As BinaryReader = New BinaryReader(reader)
 
-                Dim Length, Position As Integer
+                Dim count, size As Integer
                 reader.Seek(4, SeekOrigin.Begin)
-                Length = mem.ReadInt32
-                If Length < 0 OrElse 12L + Length * 8L > reader.Length Then
+                count = mem.ReadInt32
+                If count < 0 OrElse 12L + count * 8L > reader.Length Then
                     Throw New InvalidDataException("Invalid archive entry count")
                 End If
 
-                ReDim lvitems(Length - 1)
+                ReDim lvitems(count - 1)
                 mainlist.Items.Clear()
-                For i = 0 To Length - 1
+                For i = 0 To count - 1
                     reader.Seek(12 + (i * 8), SeekOrigin.Begin)
-                    Position = mem.ReadInt32
+                    size = mem.ReadInt32
 
                     lvitems(i) = mainlist.Items.Add("unnamed_" & i)
-                    lvitems(i).SubItems.Add(DESFile.formatSize(Position))
+                    lvitems(i).SubItems.Add(DESFile.formatSize(size))
                 Next
                 reader.Close()
                 _afs = True
