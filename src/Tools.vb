@@ -579,18 +579,18 @@ Public Class Tools
                     input.Seek(0, SeekOrigin.Begin)
                     Dim reader As New BinaryReader(input)
 
-                    Dim Width, Height, Format, start, b_width, b_height As Integer
+                    Dim Width, Bits, Format, start, Height, paletteStart As Integer
                     input.Seek(6, SeekOrigin.Begin)
                     Format = reader.ReadByte
-                    Height = reader.ReadByte
+                    Bits = reader.ReadByte
                     Width = reader.ReadUInt16
-                    b_width = reader.ReadUInt16
-                    b_height = reader.ReadInt16
+                    Height = reader.ReadUInt16
+                    paletteStart = reader.ReadInt16
                     start = reader.ReadInt16
                     If Format = 0 Then
 
-                        If Height > 32 Then Height = 32
-                        If b_height > 0 Then Return False
+                        If Bits > 32 Then Bits = 32
+                        If paletteStart > 0 Then Return False
 
                         Dim img As Bitmap = New FreeImageBitmap(input)
                         _hasPalette = False
@@ -598,7 +598,7 @@ Public Class Tools
                         _info(0) = "DDS"
                         _info(1) = img.Width
                         _info(2) = img.Height
-                        _info(3) = Height
+                        _info(3) = Bits
                         Return img
 
                     ElseIf Format = 3 Then
@@ -608,38 +608,38 @@ Public Class Tools
                         ReDim _info(4)
                         _info(0) = "PNG"
                         _info(1) = Width
-                        _info(2) = b_width
-                        _info(3) = Height
+                        _info(2) = Height
+                        _info(3) = Bits
 
-                        If Height = 8 Then
+                        If Bits = 8 Then
                             _hasPalette = True
-                            Dim bmp As New Bitmap(Width, b_width)
+                            Dim bmp As New Bitmap(Width, Height)
                             ReDim _palette(255)
-                            input.Seek(b_height, SeekOrigin.Begin)
+                            input.Seek(paletteStart, SeekOrigin.Begin)
                             Dim tmp As Byte() = New Byte(3) {}
                             For i As Integer = 0 To 255
                                 input.Read(tmp, 0, 4)
                                 _palette(i) = Color.FromArgb(tmp(3), tmp(0), tmp(1), tmp(2))
                             Next
                             input.Seek(start, SeekOrigin.Begin)
-                            For i As Integer = 0 To b_width - 1
+                            For i As Integer = 0 To Height - 1
                                 For j As Integer = 0 To Width - 1
-                                    bmp.SetPixel(j, b_width - i - 1, _palette(input.ReadByte))
+                                    bmp.SetPixel(j, Height - i - 1, _palette(input.ReadByte))
                                 Next
                             Next
                             bmp.RotateFlip(RotateFlipType.RotateNoneFlipY)
                             Return bmp
                         End If
 
-                        If Height = 32 Or Height = 24 Then
+                        If Bits = 32 Or Bits = 24 Then
                             _hasPalette = False
-                            Dim bmp As New Bitmap(Width, b_width)
+                            Dim bmp As New Bitmap(Width, Height)
                             Dim tmp As Byte() = New Byte(3) {}
                             input.Seek(start, SeekOrigin.Begin)
-                            For i As Integer = 0 To b_width - 1
+                            For i As Integer = 0 To Height - 1
                                 For j As Integer = 0 To Width - 1
                                     input.Read(tmp, 0, 4)
-                                    bmp.SetPixel(j, b_width - i - 1, Color.FromArgb(tmp(3), tmp(0), tmp(1), tmp(2)))
+                                    bmp.SetPixel(j, Height - i - 1, Color.FromArgb(tmp(3), tmp(0), tmp(1), tmp(2)))
                                 Next
                             Next
                             bmp.RotateFlip(RotateFlipType.RotateNoneFlipY)
@@ -676,7 +676,7 @@ Public Class Tools
                         Case FREE_IMAGE_FORMAT.FIF_PNG
                             Dim imgP As New FreeImageBitmap(_texture.file)
                             Dim image As FIBITMAP = FreeImage.LoadEx(_texture.file)
-                            Dim bpp As Byte
+                            Dim pixelIndex As Byte
 
                             writer.Write(Convert.ToByte(3))
                             writer.Write(Convert.ToByte(FreeImage.GetBPP(image)))
@@ -702,8 +702,8 @@ Public Class Tools
                                     memory_.Seek(1040, SeekOrigin.Begin)
                                     For y As Integer = 0 To imgP.Height - 1
                                         For x As Integer = 0 To imgP.Width - 1
-                                            FreeImage.GetPixelIndex(image, x, imgP.Height - y - 1, bpp)
-                                            writer.Write(bpp)
+                                            FreeImage.GetPixelIndex(image, x, imgP.Height - y - 1, pixelIndex)
+                                            writer.Write(pixelIndex)
                                         Next
                                     Next
 
