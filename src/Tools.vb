@@ -894,7 +894,7 @@ Public Class Tools
                     If input.Length <= 0 Then Exit Function
                     input.Seek(0, SeekOrigin.Begin)
                     Dim reader As New BinaryReader(input)
-                    Dim Count, Length, Position As Integer
+                    Dim Count, Number, Position As Integer
                     Dim Name As String
 
                     Count = reader.ReadInt32
@@ -905,13 +905,13 @@ Public Class Tools
                     ReDim lvitems(Count - 1)
                     For i = 0 To Count - 1
                         input.Seek(8 + (i * 12), SeekOrigin.Begin)
-                        Length = reader.ReadInt32
+                        Number = reader.ReadInt32
                         input.Seek(16 + (i * 12), SeekOrigin.Begin)
                         Position = reader.ReadInt32
                         input.Seek(Position, SeekOrigin.Begin)
                         Name = DESFile.getName(input)
 
-                        lvitems(i) = stringlist.Items.Add(Length)
+                        lvitems(i) = stringlist.Items.Add(Number)
                         lvitems(i).SubItems.Add(Name)
                     Next
                     Return True
@@ -924,7 +924,7 @@ Public Class Tools
                 Try
                     Dim memory_ As New MemoryStream
                     Dim writer As New BinaryWriter(memory_)
-                    Dim pos, position2, length As Integer
+                    Dim pos, position2, number As Integer
                     writer.Write(Convert.ToInt32(stringlist.Items.Count))
                     writer.Write(Convert.ToInt32(_string.id))
                     pos = memory_.Position
@@ -937,8 +937,8 @@ Public Class Tools
                     For i As Integer = 0 To stringlist.Items.Count - 1
                         position2 = memory_.Position
                         memory_.Seek(pos, SeekOrigin.Begin)
-                        length = stringlist.Items(i).SubItems(0).Text
-                        writer.Write(Convert.ToInt32(length))
+                        number = stringlist.Items(i).SubItems(0).Text
+                        writer.Write(Convert.ToInt32(number))
                         Dim size As Integer = System.Text.Encoding.UTF8.GetBytes(stringlist.Items(i).SubItems(1).Text).Length
                         writer.Write(Convert.ToInt16(size + 1))
                         writer.Write(Convert.ToInt16(size))
