@@ -1119,7 +1119,7 @@ Public Class Tools
         End Function
 
         <Runtime.InteropServices.DllImport("zlib.dll", EntryPoint:="compressBound", ExactSpelling:=True, CharSet:=Runtime.InteropServices.CharSet.Unicode, SetLastError:=True, CallingConvention:=CallingConvention.Cdecl)> _
-        Friend Shared Function compressBoundOF(ByVal srcLen As Integer) As Integer
+        Friend Shared Function compressBound(ByVal srcLen As Integer) As Integer
         End Function
 
         Public Shared Function unpack(ByVal input As MemoryStream, Optional xboxfile As Boolean = False) As MemoryStream
@@ -1159,7 +1159,7 @@ Public Class Tools
                 ReDim Info(input.Length - 1)
                 input.Read(Info, 0, Info.Length)
 
-                Dim destLen As Integer = compressBoundOF(Info.Length)
+                Dim destLen As Integer = compressBound(Info.Length)
                 Dim destInfo(destLen - 1) As Byte
                 CompressByteArray(destInfo, destLen, Info, Info.Length)
 
