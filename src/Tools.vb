@@ -1063,14 +1063,14 @@ Public Class Tools
                     count += 1
                     _list(count) = _file
                 Next
-                Array.Sort(_list, New MyComparer())
+                Array.Sort(_list, New NaturalComparer())
                 Return _list
             Catch ex As Exception
                 MsgBox("ERROR : " & ex.Message, vbCritical)
             End Try
         End Function
 
-        Public Class MyComparer
+        Public Class NaturalComparer
             Implements IComparer(Of String)
 
             Public Declare Unicode Function StrCmpLogicalW Lib "shlwapi.dll" (ByVal s1 As String, ByVal s2 As String) As Integer
